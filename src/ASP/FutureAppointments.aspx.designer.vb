@@ -8,7 +8,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents ScriptManager1 As Global.System.Web.UI.ScriptManager
 
     '''<summary>
     '''UpdateProgress1 control.
@@ -17,7 +16,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents UpdateProgress1 As Global.System.Web.UI.UpdateProgress
 
     '''<summary>
     '''UpdatePanel1 control.
@@ -26,7 +24,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents UpdatePanel1 As Global.System.Web.UI.UpdatePanel
 
     '''<summary>
     '''cmbPatient control.
@@ -35,7 +32,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents cmbPatient As Global.System.Web.UI.WebControls.DropDownList
 
     '''<summary>
     '''cmbDoctor control.
@@ -44,7 +40,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents cmbDoctor As Global.System.Web.UI.WebControls.DropDownList
 
     '''<summary>
     '''cmbHospital control.
@@ -53,7 +48,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents cmbHospital As Global.System.Web.UI.WebControls.DropDownList
 
     '''<summary>
     '''divHospital control.
@@ -62,7 +56,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divHospital As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''hidbkslno control.
@@ -71,7 +64,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidbkslno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidsessioncode control.
@@ -80,7 +72,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidsessioncode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidToken control.
@@ -89,7 +80,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidToken As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''hidPatientNumber control.
@@ -98,7 +88,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents hidPatientNumber As Global.System.Web.UI.HtmlControls.HtmlInputHidden
 
     '''<summary>
     '''divNoData control.
@@ -107,7 +96,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents divNoData As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''rptList control.
@@ -116,7 +104,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents rptList As Global.System.Web.UI.WebControls.Repeater
 
     '''<summary>
     '''imgPhot control.
@@ -125,7 +112,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents imgPhot As Global.System.Web.UI.HtmlControls.HtmlImage
 
     '''<summary>
     '''lblAppPatient control.
@@ -134,7 +120,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblAppPatient As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblAppDoctor control.
@@ -143,7 +128,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblAppDoctor As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblAppSpeciality control.
@@ -152,7 +136,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblAppSpeciality As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblAppDate control.
@@ -161,7 +144,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblAppDate As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblAppTime control.
@@ -170,7 +152,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblAppTime As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''imgConfphoto control.
@@ -179,7 +160,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents imgConfphoto As Global.System.Web.UI.HtmlControls.HtmlImage
 
     '''<summary>
     '''lblConfptname control.
@@ -188,7 +168,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblConfptname As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblConfdoc control.
@@ -197,7 +176,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblConfdoc As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''lblConfspeciality control.
@@ -206,7 +184,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents lblConfspeciality As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''spnConfappDate control.
@@ -215,7 +192,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents spnConfappDate As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''spnConSlottime control.
@@ -224,7 +200,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents spnConSlottime As Global.System.Web.UI.HtmlControls.HtmlGenericControl
 
     '''<summary>
     '''btndummy control.
@@ -233,7 +208,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btndummy As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''btndummy1 control.
@@ -242,7 +216,6 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents btndummy1 As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
     '''<summary>
     '''frmFutureAppointments control.
@@ -251,6 +224,5 @@ Partial Public Class pp_futureappointments_aspx
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents frmFutureAppointments As Global.System.Web.UI.HtmlControls.HtmlForm
 End Class
 End Namespace
