@@ -10,7 +10,7 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' <summary>Sends a browser that has not signed in to the portal's sign-in page.</summary>
         Public Sub CheckPotalSession()
             Dim context As HttpContext = HttpContext.Current
-            If context.Session Is Nothing OrElse context.Session("PortalUserCode") Is Nothing Then
+            If context.Session("PortalUserCode") Is Nothing Then
                 context.Response.Redirect("~/PP/Login.aspx", True)
             End If
         End Sub
