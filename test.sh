@@ -16,7 +16,7 @@ runuser -u postgres -- psql -q -c "DROP DATABASE IF EXISTS $DB_NAME"
 
 DB_NAME=$DB_NAME SITE_DIR=$site bash serve.sh "$PORT" >"$site/serve.log" 2>&1 &
 server=$!
-trap 'status=$?; kill $server 2>/dev/null; wait $server 2>/dev/null; rm -rf "$site"; exit $status' EXIT
+trap 'status=$?; kill $server 2>/dev/null; wait $server 2>/dev/null || true; rm -rf "$site"; exit $status' EXIT
 for _ in $(seq 120); do
   curl -s -o /dev/null "http://127.0.0.1:$PORT/PP/Login.aspx" && break
   kill -0 $server 2>/dev/null || { cat "$site/serve.log"; exit 1; }
