@@ -4,7 +4,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 PORT=${PORT:-8090}
-DB_NAME=futureappointments_test
+DB_NAME=futureappointments_test  # tests/PageTests/App.config names it too
 site=$(mktemp -d)
 
 dotnet build stubs/Login/PortalLoginStub.vbproj -nologo -v q
@@ -23,6 +23,4 @@ for _ in $(seq 120); do
   sleep 1
 done
 
-PORTAL_URL=http://127.0.0.1:$PORT PORTAL_LOG="$site/App_Data/ErrorLog.txt" \
-PORTAL_DB="Host=127.0.0.1;Database=$DB_NAME;Username=portal;Password=portal" \
-  dotnet test tests/PageTests/PageTests.vbproj -nologo
+PORTAL_URL=http://127.0.0.1:$PORT PORTAL_LOG="$site/App_Data/ErrorLog.txt" dotnet test tests/PageTests/PageTests.vbproj -nologo

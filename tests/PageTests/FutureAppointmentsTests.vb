@@ -1,5 +1,6 @@
 Imports System.Net
 Imports Cylaza.Mediware.CAS.Core
+Imports Cylaza.Mediware.CAS.Domain
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -154,6 +155,13 @@ Public Class FutureAppointmentsTests
         Portal.Sql("UPDATE AppointmentBooking SET ApBk_AppCancel = 'Y' WHERE ApBk_SLNO = '101'")
         _portal.Send("/PP/FutureAppointments.aspx")
         Assert.DoesNotContain("btnPrint", _portal.Cards()("101"))
+    End Sub
+
+    <Fact>
+    Public Sub AppointmentHistory_SplitsAtTheDate_AndCallsAPastUnvisitedBookingNotVisited()
+        Dim history As New PortalUserBLL()
+        Assert.Equal({"100|Not Visited"}, From row As DataRow In history.GetAppointmentHistory(Date.Today, 0, 1, "All", False).Rows Select row("BK_SLNO") & "|" & row("Status"))
+        Assert.Equal({"100", "101", "102", "103"}, From row As DataRow In history.GetAppointmentHistory(Date.Today.AddDays(-1), 0, 1, "", True).Rows Select row("BK_SLNO"))
     End Sub
 
     <Fact>

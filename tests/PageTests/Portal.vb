@@ -1,9 +1,10 @@
+Imports System.Configuration
 Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
 Imports Npgsql
 
-''' <summary>One browser on the portal that test.sh serves (PORTAL_URL), and the database behind it (PORTAL_DB).</summary>
+''' <summary>One browser on the portal that test.sh serves (PORTAL_URL), and the database behind it (App.config).</summary>
 Public Class Portal
     Private Shared ReadOnly BaseUrl As String = Environment.GetEnvironmentVariable("PORTAL_URL")
     Private Shared ReadOnly LogFile As String = Environment.GetEnvironmentVariable("PORTAL_LOG")
@@ -79,7 +80,7 @@ Public Class Portal
     End Function
 
     Public Shared Function Sql(ByVal command As String) As Object
-        Using conn As New NpgsqlConnection(Environment.GetEnvironmentVariable("PORTAL_DB"))
+        Using conn As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString)
             conn.Open()
             Using cmd As New NpgsqlCommand(command, conn)
                 Return cmd.ExecuteScalar()
