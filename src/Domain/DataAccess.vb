@@ -8,7 +8,7 @@ Namespace Cylaza.Mediware.CAS.Domain
 
         ''' <summary>Runs strSql, the criteria's WHERE clause and strTail; values are parameter name and value pairs.</summary>
         Friend Function GetTable(ByVal strSql As String, ByVal objCriteria As Criteria, ByVal strTail As String, ByVal ParamArray values() As Object) As DataTable
-            Using conn As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString), cmd As NpgsqlCommand = conn.CreateCommand()
+            Using conn As NpgsqlConnection = NewConnection(), cmd As NpgsqlCommand = conn.CreateCommand()
                 cmd.CommandText = strSql + If(objCriteria Is Nothing, "", objCriteria.ToWhereClause(cmd)) + strTail
                 AddValues(cmd, values)
                 Dim dt As New DataTable
@@ -21,12 +21,16 @@ Namespace Cylaza.Mediware.CAS.Domain
 
         ''' <summary>Runs a statement and returns the number of rows it touched.</summary>
         Friend Function Execute(ByVal strSql As String, ByVal ParamArray values() As Object) As Integer
-            Using conn As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString), cmd As NpgsqlCommand = conn.CreateCommand()
+            Using conn As NpgsqlConnection = NewConnection(), cmd As NpgsqlCommand = conn.CreateCommand()
                 cmd.CommandText = strSql
                 AddValues(cmd, values)
                 conn.Open()
                 Return cmd.ExecuteNonQuery()
             End Using
+        End Function
+
+        Private Function NewConnection() As NpgsqlConnection
+            Return New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString)
         End Function
 
         Private Sub AddValues(ByVal cmd As NpgsqlCommand, ByVal values() As Object)
