@@ -124,7 +124,7 @@ Partial Class PPortal_FutureAppointments
                 Dim OldDoctor As String
                 OldDoctor = cmbDoctor.SelectedValue
                 FillDoctor(strListDO)
-                cmbDoctor.SelectedValue = OldDoctor
+                If IsNothing(cmbDoctor.Items.FindByValue(OldDoctor)) Then DoCode = "0" Else cmbDoctor.SelectedValue = OldDoctor
             End If
 
             divNoData.Visible = False
@@ -263,6 +263,9 @@ Partial Class PPortal_FutureAppointments
                         FillDoctor()
                         FillAppointments(cmbPatient.SelectedValue, cmbDoctor.SelectedValue, cmbHospital.SelectedValue)
 
+                    Else
+                        Session("HoCode") = _oldHospital
+                        cmbHospital.SelectedValue = _oldHospital
                     End If
                 Else
                     FillPatient()
@@ -285,6 +288,7 @@ Partial Class PPortal_FutureAppointments
 
     Protected Sub btndummy_ServerClick(sender As Object, e As EventArgs) Handles btndummy.ServerClick
         Try
+            If Not IsOwnBooking() Then Exit Sub
 
             Dim dt As DataTable
             Dim dtPat As New DataTable
@@ -372,7 +376,7 @@ Partial Class PPortal_FutureAppointments
             dto.ApBk_AppCancelRemark = "Cancelled From Patient Portal "
             dto.UserCode = Session("PortalUser")
             Dim objAppointMentBll As New AppointmentBLL
-            Dim _result As Boolean = objAppointMentBll.Cancel(dto, "Y")
+            Dim _result As Boolean = IsOwnBooking() AndAlso objAppointMentBll.Cancel(dto, "Y")
             If _result = True Then
                 FillAppointments(cmbPatient.SelectedValue, cmbDoctor.SelectedValue, cmbHospital.SelectedValue)
                 _genFun.RunScript(Me, "ShowConfirmationDiv();", False)
@@ -384,4 +388,11 @@ Partial Class PPortal_FutureAppointments
         End Try
 
     End Sub
+
+    ''' <summary>True when the booking in hidbkslno, at the selected hospital, is one of the user's future appointments,
+    ''' and of the patient in hidPatientNumber when it is set.</summary>
+    Private Function IsOwnBooking() As Boolean
+        Dim dt As DataTable = New PortalUserBLL().GetAppointmentHistory(Date.Today, 0, Session("PortalUserCode"), hidPatientNumber.Value.Trim, True)
+        Return dt.Select("[BK_SLNO]='" + hidbkslno.Value.Trim.Replace("'", "''") + "' AND [MH_CODE]='" + cmbHospital.SelectedValue.Replace("'", "''") + "'").Count > 0
+    End Function
 End Class

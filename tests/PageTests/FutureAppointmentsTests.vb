@@ -69,6 +69,12 @@ Public Class FutureAppointmentsTests
         _portal.SignIn("anna", "secret")
         _portal.PostBack("cmbPatient", "cmbPatient", "P2")
         Assert.Equal({"102"}, _portal.Cards().Keys)
+        ' A doctor picked whom P2 has no booking with gives way to All.
+        _portal.SignIn("anna", "secret")
+        _portal.PostBack("cmbDoctor", "cmbDoctor", "7")
+        _portal.PostBack("cmbPatient", "cmbPatient", "P2")
+        Assert.Equal({"102"}, _portal.Cards().Keys)
+        Assert.Equal("0", _portal.Selected("cmbDoctor"))
     End Sub
 
     <Fact>
@@ -103,6 +109,12 @@ Public Class FutureAppointmentsTests
     <Fact>
     Public Sub CardCancel_FillsTheDetailsPopup_WithTheSlotOrTheToken()
         _portal.SignIn("anna", "secret")
+        ' Neither a booking nor a patient that is not among the user's cards is shown.
+        Portal.Sql("UPDATE Patient SET PT_Photo = 'carl.jpg' WHERE PT_NO = 'P3'")
+        _portal.PostBack("btndummy", "hidbkslno", "104", "hidPatientNumber", "P3")
+        Assert.DoesNotContain("Carl Other", _portal.Html)
+        _portal.PostBack("btndummy", "hidbkslno", "101", "hidPatientNumber", "P3")
+        Assert.DoesNotContain("carl.jpg", _portal.Html)
         _portal.PostBack("btndummy", "hidbkslno", "101", "hidPatientNumber", "P1", "hidsessioncode", "M", "hidToken", "4")
         Dim day As Date = Date.Today.AddDays(3)
         Assert.Equal("Anna Smith", _portal.Text("lblAppPatient"))
@@ -132,6 +144,9 @@ Public Class FutureAppointmentsTests
         Assert.Contains("<b>Cancelled</b>", card)
         Assert.DoesNotContain("ActionButton cancel", card)
         Assert.Contains("ShowConfirmationDiv();", _portal.Html)
+        ' A booking that is not among the user's cards is not cancelled.
+        _portal.PostBack("btndummy1", "hidbkslno", "104", "hidPatientNumber", "P3")
+        Assert.Equal("N", Portal.Sql("SELECT ApBk_AppCancel FROM AppointmentBooking WHERE ApBk_SLNO = '104'"))
     End Sub
 
     <Fact>
