@@ -106,13 +106,12 @@ Partial Class PPortal_FutureAppointments
     End Sub
 
 
-    Private Sub FillAppointments(ByVal PatienId As String, Optional ByVal DoCode As String = "", Optional ByVal HoCode As String = "")
+    Private Sub FillAppointments(ByVal PatientId As String, Optional ByVal DoCode As String = "", Optional ByVal HoCode As String = "")
         Dim strListDO As String = ""
         Try
-            Dim objBookAppointmentBLL As New AppointmentBLL
             Dim dt As New DataTable
             Dim objPortal As New PortalUserBLL
-            dt = objPortal.GetAppointmentHistory(Date.Today, 0, Session("PortalUserCode"), PatienId, True)
+            dt = objPortal.GetAppointmentHistory(Date.Today, 0, Session("PortalUserCode"), PatientId, True)
 
             Dim distinctDO As DataTable = New DataView(dt).ToTable(True, "DO_CODE")
             If distinctDO.Rows.Count > 0 Then
